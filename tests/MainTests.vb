@@ -3,10 +3,10 @@ Public Class MainTests
 
     <Fact>
     Public Sub ButtonOpensAroAndClosingAroShowsMainAgain()
-        Dim main As Application_ARO.Main = Application_ARO.My.Forms.Main
+        Dim main As Main = Application_ARO.My.Forms.Main
         main.Show()
         main.btnaro.PerformClick()
-        Dim aro As Application_ARO.ARO = Application_ARO.My.Forms.ARO
+        Dim aro As ARO = Application_ARO.My.Forms.ARO
         Assert.True(aro.Visible)
         Assert.False(main.Visible)
         aro.Close()
