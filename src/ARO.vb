@@ -23,24 +23,32 @@ Public Class ARO
     ''' </summary>
     Public Sub ProcessDirectory(ByVal targetDirectory As String)
         Dim fileEntries As String() = System.IO.Directory.GetFiles(targetDirectory)
+        ' A file or subfolder that cannot be read is passed over, and the walk goes on.
         For Each f As String In fileEntries
-            Call ProcessFile(f)
+            Try
+                Call ProcessFile(f)
+            Catch ex As Exception
+            End Try
         Next
         Dim subdirectoryEntries As String() = System.IO.Directory.GetDirectories(targetDirectory)
         For Each d As String In subdirectoryEntries
-            Call ProcessDirectory(d)
+            Try
+                Call ProcessDirectory(d)
+            Catch ex As Exception
+            End Try
         Next
     End Sub
 
     Public Sub ProcessFile(ByVal file As String)
         Dim file1 As New TreeNode
         Dim ext As Icon = System.Drawing.Icon.ExtractAssociatedIcon(file)
-        ' The scan runs on the UI thread, so pumping messages here keeps the form repainting and
-        ' responsive between files.
+        ' The scan runs on the UI thread, so pumping messages here keeps the form repainting
+        ' between files. The workers disable the form meanwhile, so no click reaches it.
         Application.DoEvents()
         ' Icons are keyed by full path, so each file gets its own image entry. The key check
         ' avoids a duplicate-key add if the same path is processed twice.
         If Not tvprograms.ImageList.Images.ContainsKey(file) Then tvprograms.ImageList.Images.Add(file, ext.ToBitmap)
+        ext.Dispose()
         file1 = New TreeNode
         ' Windows paths contain no "/", so LastIndexOf returns -1 and the whole path is passed on.
         ' GetFileNameWithoutExtension still strips the folder, e.g. "C:\Users\x\Music\song.mp3"
@@ -468,12 +476,16 @@ Public Class ARO
     Private Sub CookieWorker_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles CookieWorker.ProgressChanged
         Dim COOKIES As String = Environment.GetFolderPath(Environment.SpecialFolder.Cookies)
         Me.Cursor = Cursors.WaitCursor
-        ' Any exception, such as a folder that cannot be read, ends the whole walk at that point.
-        ' Nodes already added stay in the tree.
+        ' ProcessFile pumps messages, so the worker's completion may run before the scan ends. The
+        ' form takes no clicks until then.
+        Me.Enabled = False
+        ' ProcessDirectory passes over a file or subfolder that cannot be read. Only a location that
+        ' cannot be read ends the walk here, with nothing listed.
         Try
             GetFiles(COOKIES)
         Catch ex As Exception
         End Try
+        Me.Enabled = True
         If tvprograms.Nodes.Count > 0 Then
             tvprograms.Enabled = True
         Else
@@ -496,10 +508,12 @@ Public Class ARO
     Private Sub MusicWorker_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles MusicWorker.ProgressChanged
         Me.Cursor = Cursors.WaitCursor
         Dim MUSIC As String = Environment.GetFolderPath(Environment.SpecialFolder.MyMusic)
+        Me.Enabled = False
         Try
             GetFiles(MUSIC)
         Catch ex As Exception
         End Try
+        Me.Enabled = True
         If tvprograms.Nodes.Count > 0 Then
             tvprograms.Enabled = True
         Else
@@ -520,6 +534,7 @@ Public Class ARO
 
     Private Sub DocumentsWorker_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles DocumentsWorker.ProgressChanged
         Dim DOCUMENTS As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
+        Me.Enabled = False
         Try
             Try
                 GetFiles(DOCUMENTS)
@@ -527,6 +542,7 @@ Public Class ARO
             End Try
         Catch ex As Exception
         End Try
+        Me.Enabled = True
         If tvprograms.Nodes.Count > 0 Then
             tvprograms.Enabled = True
         Else
@@ -546,6 +562,7 @@ Public Class ARO
 
     Private Sub SystemWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles SystemWorker.ProgressChanged
         Dim SYSTEM As String = Environment.GetFolderPath(Environment.SpecialFolder.System)
+        Me.Enabled = False
         Try
             Try
                 GetFiles(SYSTEM)
@@ -553,6 +570,7 @@ Public Class ARO
             End Try
         Catch ex As Exception
         End Try
+        Me.Enabled = True
         If tvprograms.Nodes.Count > 0 Then
             tvprograms.Enabled = True
         Else
@@ -572,10 +590,12 @@ Public Class ARO
 
     Private Sub ProgramsWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles ProgramsWorker.ProgressChanged
         Dim PROGRAMS As String = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
+        Me.Enabled = False
         Try
             GetFiles(PROGRAMS)
         Catch ex As Exception
         End Try
+        Me.Enabled = True
         If tvprograms.Nodes.Count > 0 Then
             tvprograms.Enabled = True
         Else

@@ -9,8 +9,9 @@ Public Class AROTests
     Private ReadOnly home As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
     Private ReadOnly aro As ARO
     Private WithEvents boxTimer As New Timer With {.Interval = 50}
-    Private answer As String
+    Private ReadOnly answers As New Queue(Of String)
     Private answered As Integer
+    Private Declare Function seteuid Lib "libc" (ByVal euid As Integer) As Integer
 
     Public Sub New()
         If Directory.Exists(home) Then Directory.Delete(home, True)
@@ -63,19 +64,34 @@ Public Class AROTests
     End Sub
 
     ''' <summary>
-    ''' The next message box that opens is answered with the button of this text.
+    ''' The next message box that opens is answered with the button of this text; a second call
+    ''' answers the box after it.
     ''' </summary>
     Private Sub AnswerBox(ByVal text As String)
-        answer = text
+        answers.Enqueue(text)
         boxTimer.Start()
     End Sub
 
     Private Sub boxTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles boxTimer.Tick
         Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal)
         If box Is Nothing Then Exit Sub
-        boxTimer.Stop()
+        Dim answer As String = answers.Dequeue()
+        If answers.Count = 0 Then boxTimer.Stop()
         answered += 1
         box.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = answer).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Runs a step as the user nobody, as a user without admin rights would: HOME and what the
+    ''' test makes in it belong to root.
+    ''' </summary>
+    Private Sub WithoutAdminRights(ByVal action As Action)
+        Assert.Equal(0, seteuid(65534))
+        Try
+            action()
+        Finally
+            seteuid(0)
+        End Try
     End Sub
 
     ''' <summary>
@@ -109,7 +125,14 @@ Public Class AROTests
         MakeFile("d.dat")
         Pick("Open Programs", "Documents", "txt")
         Assert.False(aro.tvprograms.Enabled)
+        ' The worker's completion can arrive while the scan still pumps messages: until the scan
+        ' ends, the form takes no clicks.
+        Dim scanned As Boolean = False
+        Dim clickable As Boolean = False
+        AddHandler aro.DocumentsWorker.ProgressChanged, Sub() scanned = True
+        AddHandler aro.DocumentsWorker.RunWorkerCompleted, Sub() clickable = Not scanned AndAlso aro.Enabled
         GetList()
+        Assert.False(clickable)
         Assert.Equal({"a", "b"}, Names())
         Assert.Equal(top, aro.tvprograms.Nodes(0).Tag)
         Assert.Equal(nested, aro.tvprograms.Nodes(1).Tag)
@@ -122,6 +145,16 @@ Public Class AROTests
         Assert.True(aro.btnlist.Enabled)
         GetList()
         Assert.Subset(New HashSet(Of String)(Names()), New HashSet(Of String)({"a", "b", "c", "d"}))
+        ' A folder that the user may not read is passed over, and the walk goes on after it.
+        MakeFile("x/e.txt")
+        MakeFile("y/f.txt")
+        For Each locked As String In {"x/locked", "y/locked"}
+            Directory.CreateDirectory(IO.Path.Combine(home, locked))
+            Process.Start("chmod", "700 " & IO.Path.Combine(home, locked)).WaitForExit()
+        Next
+        aro.cbextension.SelectedItem = "txt"
+        WithoutAdminRights(AddressOf GetList)
+        Assert.Equal({"a", "b", "e", "f"}, Names().OrderBy(Function(n) n).ToArray())
     End Sub
 
     <Fact>
