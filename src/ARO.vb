@@ -340,14 +340,23 @@ Public Class ARO
                             mediaplayer.Ctlcontrols.play()
                             txtsong.Text = mediaplayer.currentMedia.sourceURL.Substring(mediaplayer.currentMedia.sourceURL.LastIndexOf("\") + 1) & " - " & mediaplayer.currentMedia.durationString
                         Else
-                            ' The file opens with whatever application Windows associates with it.
-                            Process.Start(e.Node.Tag)
+                            ' The file opens with whatever application Windows associates with it. If
+                            ' none does, a box says why.
+                            Try
+                                Process.Start(e.Node.Tag)
+                            Catch ex As Exception
+                                MsgBox(ex.Message)
+                            End Try
                         End If
                     End If
                 ElseIf cbaro.SelectedItem = "Remove Programs" Then
                     If e.Node.Text <> "" Then
                         If MessageBox.Show("Are you sure you want to completely remove " & e.Node.Text & " from your computer?", "Are You Sure?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                            System.IO.File.Delete(e.Node.Tag)
+                            Try
+                                System.IO.File.Delete(e.Node.Tag)
+                            Catch ex As Exception
+                                MsgBox(ex.Message)
+                            End Try
                             ' The node is dropped only if the file is gone after Delete, so the
                             ' list keeps matching the disk.
                             If Not System.IO.File.Exists(e.Node.Tag) Then
@@ -402,12 +411,20 @@ Public Class ARO
 
     Private Sub mnuremoveall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuremoveall.Click
         Dim file1 As New TreeNode
+        Dim kept As New List(Of TreeNode)
         For Each file1 In tvprograms.Nodes
-            System.IO.File.Delete(file1.Tag)
+            Try
+                System.IO.File.Delete(file1.Tag)
+            Catch ex As Exception
+                MsgBox(ex.Message)
+            End Try
+            ' As with a single removal, a file still on disk keeps its node.
+            If System.IO.File.Exists(file1.Tag) Then kept.Add(file1)
         Next
         ' Nodes are cleared after the loop, not inside it, because removing from tvprograms.Nodes
         ' while enumerating it would break the For Each.
         tvprograms.Nodes.Clear()
+        tvprograms.Nodes.AddRange(kept.ToArray())
         If tvprograms.Nodes.Count > 0 Then
             tvprograms.Enabled = True
         Else

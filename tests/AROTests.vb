@@ -186,6 +186,13 @@ Public Class AROTests
             Threading.Thread.Sleep(50)
         End While
         Assert.True(File.Exists(script & ".ran"))
+        ' Nothing here opens a text file: the start fails and a box says why.
+        MakeFile("note.txt")
+        aro.cbextension.SelectedItem = "txt"
+        GetList()
+        AnswerBox("OK")
+        DoubleClick("note")
+        Assert.Equal(1, answered)
     End Sub
 
     <Fact>
@@ -227,6 +234,13 @@ Public Class AROTests
         Assert.True(File.Exists(keep))
         Assert.False(File.Exists(gone))
         Assert.Equal({"keep"}, Names())
+        ' A file that the user may not delete stays listed, and a box says why.
+        AnswerBox("Yes")
+        AnswerBox("OK")
+        WithoutAdminRights(Sub() DoubleClick("keep"))
+        Assert.Equal(4, answered)
+        Assert.True(File.Exists(keep))
+        Assert.Equal({"keep"}, Names())
         aro.cbaro.SelectedItem = "Open Programs"
         Assert.Contains("Windows", aro.cblocation.Items.Cast(Of String)())
     End Sub
@@ -248,6 +262,20 @@ Public Class AROTests
         Assert.True(File.Exists(other))
         Assert.Empty(Names())
         Assert.False(aro.tvprograms.Enabled)
+        ' A file that the user may not delete stops nothing: the others go, and its node stays.
+        Dim kept As String = MakeFile("a.txt")
+        Dim freed As String = MakeFile("open/b.txt")
+        Process.Start("chmod", "777 " & IO.Path.GetDirectoryName(freed)).WaitForExit()
+        aro.cbextension.SelectedItem = "pdf"
+        aro.cbextension.SelectedItem = "txt"
+        GetList()
+        AnswerBox("OK")
+        WithoutAdminRights(AddressOf ContextItem().PerformClick)
+        Assert.Equal(1, answered)
+        Assert.True(File.Exists(kept))
+        Assert.False(File.Exists(freed))
+        Assert.Equal({"a"}, Names())
+        Assert.True(aro.tvprograms.Enabled)
     End Sub
 
 End Class
