@@ -8,13 +8,20 @@ Public Class ARO
 
     ''' <summary>
     ''' Accepts either a single file or a folder. A path that is neither adds nothing.
+    ''' ProcessFile pumps messages, so a worker's completion may run before the scan ends; the
+    ''' form takes no clicks until then.
     ''' </summary>
     Public Sub GetFiles(ByVal path As String)
-        If System.IO.File.Exists(path) Then
-            ProcessFile(path)
-        ElseIf System.IO.Directory.Exists(path) Then
-            ProcessDirectory(path)
-        End If
+        Me.Enabled = False
+        Try
+            If System.IO.File.Exists(path) Then
+                ProcessFile(path)
+            ElseIf System.IO.Directory.Exists(path) Then
+                ProcessDirectory(path)
+            End If
+        Finally
+            Me.Enabled = True
+        End Try
     End Sub
 
     ''' <summary>
@@ -43,7 +50,7 @@ Public Class ARO
         Dim file1 As New TreeNode
         Dim ext As Icon = System.Drawing.Icon.ExtractAssociatedIcon(file)
         ' The scan runs on the UI thread, so pumping messages here keeps the form repainting
-        ' between files. The workers disable the form meanwhile, so no click reaches it.
+        ' between files. GetFiles disables the form meanwhile, so no click reaches it.
         Application.DoEvents()
         ' Icons are keyed by full path, so each file gets its own image entry. The key check
         ' avoids a duplicate-key add if the same path is processed twice.
@@ -493,16 +500,12 @@ Public Class ARO
     Private Sub CookieWorker_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles CookieWorker.ProgressChanged
         Dim COOKIES As String = Environment.GetFolderPath(Environment.SpecialFolder.Cookies)
         Me.Cursor = Cursors.WaitCursor
-        ' ProcessFile pumps messages, so the worker's completion may run before the scan ends. The
-        ' form takes no clicks until then.
-        Me.Enabled = False
         ' ProcessDirectory passes over a file or subfolder that cannot be read. Only a location that
         ' cannot be read ends the walk here, with nothing listed.
         Try
             GetFiles(COOKIES)
         Catch ex As Exception
         End Try
-        Me.Enabled = True
         If tvprograms.Nodes.Count > 0 Then
             tvprograms.Enabled = True
         Else
@@ -525,12 +528,10 @@ Public Class ARO
     Private Sub MusicWorker_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles MusicWorker.ProgressChanged
         Me.Cursor = Cursors.WaitCursor
         Dim MUSIC As String = Environment.GetFolderPath(Environment.SpecialFolder.MyMusic)
-        Me.Enabled = False
         Try
             GetFiles(MUSIC)
         Catch ex As Exception
         End Try
-        Me.Enabled = True
         If tvprograms.Nodes.Count > 0 Then
             tvprograms.Enabled = True
         Else
@@ -551,7 +552,6 @@ Public Class ARO
 
     Private Sub DocumentsWorker_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles DocumentsWorker.ProgressChanged
         Dim DOCUMENTS As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
-        Me.Enabled = False
         Try
             Try
                 GetFiles(DOCUMENTS)
@@ -559,7 +559,6 @@ Public Class ARO
             End Try
         Catch ex As Exception
         End Try
-        Me.Enabled = True
         If tvprograms.Nodes.Count > 0 Then
             tvprograms.Enabled = True
         Else
@@ -579,7 +578,6 @@ Public Class ARO
 
     Private Sub SystemWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles SystemWorker.ProgressChanged
         Dim SYSTEM As String = Environment.GetFolderPath(Environment.SpecialFolder.System)
-        Me.Enabled = False
         Try
             Try
                 GetFiles(SYSTEM)
@@ -587,7 +585,6 @@ Public Class ARO
             End Try
         Catch ex As Exception
         End Try
-        Me.Enabled = True
         If tvprograms.Nodes.Count > 0 Then
             tvprograms.Enabled = True
         Else
@@ -607,12 +604,10 @@ Public Class ARO
 
     Private Sub ProgramsWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles ProgramsWorker.ProgressChanged
         Dim PROGRAMS As String = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
-        Me.Enabled = False
         Try
             GetFiles(PROGRAMS)
         Catch ex As Exception
         End Try
-        Me.Enabled = True
         If tvprograms.Nodes.Count > 0 Then
             tvprograms.Enabled = True
         Else
