@@ -180,7 +180,7 @@ Public Class ARO
 
 #End Region
 
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ARO_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If tvprograms.Nodes.Count > 0 Then
             tvprograms.Enabled = True
         Else
@@ -191,11 +191,11 @@ Public Class ARO
     ''' <summary>
     ''' Closing this form brings Main back.
     ''' </summary>
-    Private Sub Form2_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub ARO_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         Main.Show()
     End Sub
 
-    Private Sub btnstart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnlist.Click
+    Private Sub btnlist_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnlist.Click
         Dim NewNode1 As TreeNode
         ' "Add Programs" lists no files. It shows one node whose double-click opens the download
         ' page.
@@ -576,7 +576,7 @@ Public Class ARO
         SystemWorker.ReportProgress(0)
     End Sub
 
-    Private Sub SystemWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles SystemWorker.ProgressChanged
+    Private Sub SystemWorker_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles SystemWorker.ProgressChanged
         Dim SYSTEM As String = Environment.GetFolderPath(Environment.SpecialFolder.System)
         Try
             Try
@@ -598,11 +598,11 @@ Public Class ARO
         tvprograms.Focus()
     End Sub
 
-    Private Sub ProgramsWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ProgramsWorker.DoWork
+    Private Sub ProgramsWorker_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ProgramsWorker.DoWork
         ProgramsWorker.ReportProgress(0)
     End Sub
 
-    Private Sub ProgramsWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles ProgramsWorker.ProgressChanged
+    Private Sub ProgramsWorker_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles ProgramsWorker.ProgressChanged
         Dim PROGRAMS As String = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
         Try
             GetFiles(PROGRAMS)
@@ -615,7 +615,7 @@ Public Class ARO
         End If
     End Sub
 
-    Private Sub ProgramsWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles ProgramsWorker.RunWorkerCompleted
+    Private Sub ProgramsWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles ProgramsWorker.RunWorkerCompleted
         btnlist.Text = "Get List ---->"
         btnlist.Enabled = False
         Me.Cursor = Cursors.Default
