@@ -47,7 +47,7 @@ Public Class ARO
     End Sub
 
     Public Sub ProcessFile(ByVal file As String)
-        Dim file1 As New TreeNode
+        Dim fileNode As New TreeNode
         Dim ext As Icon = System.Drawing.Icon.ExtractAssociatedIcon(file)
         ' The scan runs on the UI thread, so pumping messages here keeps the form repainting
         ' between files. GetFiles disables the form meanwhile, so no click reaches it.
@@ -56,27 +56,24 @@ Public Class ARO
         ' avoids a duplicate-key add if the same path is processed twice.
         If Not tvprograms.ImageList.Images.ContainsKey(file) Then tvprograms.ImageList.Images.Add(file, ext.ToBitmap)
         ext.Dispose()
-        file1 = New TreeNode
-        ' Windows paths contain no "/", so LastIndexOf returns -1 and the whole path is passed on.
-        ' GetFileNameWithoutExtension still strips the folder, e.g. "C:\Users\x\Music\song.mp3"
-        ' gives "song".
-        Dim filename As String = System.IO.Path.GetFileNameWithoutExtension(file.Substring(file.LastIndexOf("/") + 1))
-        file1.Text = filename
+        ' GetFileNameWithoutExtension strips the folder, e.g. "C:\Users\x\Music\song.mp3" gives
+        ' "song".
+        fileNode.Text = System.IO.Path.GetFileNameWithoutExtension(file)
         ' Tag keeps the full path. Open, play and delete all read the path from here, not from
         ' Text.
-        file1.Tag = file
-        file1.ImageKey = file
-        file1.SelectedImageKey = file
-        If Not tvprograms.Nodes.Contains(file1) Then
+        fileNode.Tag = file
+        fileNode.ImageKey = file
+        fileNode.SelectedImageKey = file
+        If Not tvprograms.Nodes.Contains(fileNode) Then
             ' The match is a plain suffix test without a dot, and it is case-sensitive. For
             ' example, "txt" matches "a.txt" but not "a.TXT".
-            If file.EndsWith(CStr(cbextension.SelectedItem)) Then
+            If file.EndsWith(cbextension.SelectedItem) Then
                 tvprograms.BeginUpdate()
-                tvprograms.Nodes.Add(file1)
+                tvprograms.Nodes.Add(fileNode)
                 tvprograms.EndUpdate()
             ElseIf cbextension.SelectedItem = "All Types" Then
                 tvprograms.BeginUpdate()
-                tvprograms.Nodes.Add(file1)
+                tvprograms.Nodes.Add(fileNode)
                 tvprograms.EndUpdate()
             End If
         End If
@@ -196,14 +193,14 @@ Public Class ARO
     End Sub
 
     Private Sub btnlist_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnlist.Click
-        Dim NewNode1 As TreeNode
+        Dim NewNode As TreeNode
         ' "Add Programs" lists no files. It shows one node whose double-click opens the download
         ' page.
         If cbaro.SelectedItem = "Add Programs" Then
-            NewNode1 = New TreeNode
-            NewNode1.Text = "All of the most updated applications by Bluefield Labs can be found on MediaFire. Click here!"
+            NewNode = New TreeNode
+            NewNode.Text = "All of the most updated applications by Bluefield Labs can be found on MediaFire. Click here!"
             tvprograms.Nodes.Clear()
-            tvprograms.Nodes.Add(NewNode1)
+            tvprograms.Nodes.Add(NewNode)
             tvprograms.Enabled = True
             btnlist.Enabled = False
         ElseIf cbextension.SelectedItem = "" Then
@@ -333,8 +330,6 @@ Public Class ARO
     End Sub
 
     Private Sub tvprograms_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles tvprograms.NodeMouseDoubleClick
-        Dim procinfo As New ProcessStartInfo
-        Dim procstart As New Process
         Select Case e.Button
             Case Windows.Forms.MouseButtons.Left
                 If cbaro.SelectedItem = "Open Programs" Then
@@ -417,16 +412,15 @@ Public Class ARO
     End Sub
 
     Private Sub mnuremoveall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuremoveall.Click
-        Dim file1 As New TreeNode
         Dim kept As New List(Of TreeNode)
-        For Each file1 In tvprograms.Nodes
+        For Each fileNode As TreeNode In tvprograms.Nodes
             Try
-                System.IO.File.Delete(file1.Tag)
+                System.IO.File.Delete(fileNode.Tag)
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
             ' As with a single removal, a file still on disk keeps its node.
-            If System.IO.File.Exists(file1.Tag) Then kept.Add(file1)
+            If System.IO.File.Exists(fileNode.Tag) Then kept.Add(fileNode)
         Next
         ' Nodes are cleared after the loop, not inside it, because removing from tvprograms.Nodes
         ' while enumerating it would break the For Each.
@@ -456,11 +450,9 @@ Public Class ARO
 #Region " Media Player "
 
     Private Sub mnuplayall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuplayall.Click
-        Dim playlist As WMPLib.IWMPPlaylist = Nothing
-        Dim file As New TreeNode
-        playlist = mediaplayer.newPlaylist("Application ARO Songs", "")
+        Dim playlist As WMPLib.IWMPPlaylist = mediaplayer.newPlaylist("Application ARO Songs", "")
         ' The playlist follows tree order.
-        For Each file In tvprograms.Nodes
+        For Each file As TreeNode In tvprograms.Nodes
             playlist.appendItem(mediaplayer.newMedia(file.Tag))
         Next
         mediaplayer.currentPlaylist = playlist
@@ -553,10 +545,7 @@ Public Class ARO
     Private Sub DocumentsWorker_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles DocumentsWorker.ProgressChanged
         Dim DOCUMENTS As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
         Try
-            Try
-                GetFiles(DOCUMENTS)
-            Catch ex As Exception
-            End Try
+            GetFiles(DOCUMENTS)
         Catch ex As Exception
         End Try
         If tvprograms.Nodes.Count > 0 Then
@@ -579,10 +568,7 @@ Public Class ARO
     Private Sub SystemWorker_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles SystemWorker.ProgressChanged
         Dim SYSTEM As String = Environment.GetFolderPath(Environment.SpecialFolder.System)
         Try
-            Try
-                GetFiles(SYSTEM)
-            Catch ex As Exception
-            End Try
+            GetFiles(SYSTEM)
         Catch ex As Exception
         End Try
         If tvprograms.Nodes.Count > 0 Then
